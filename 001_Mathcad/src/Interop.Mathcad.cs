@@ -118,4 +118,26 @@ namespace Mathcad {
         
         mcCMTYesNo = 3,
     }
+    
+    public interface Application {
+        
+        bool Visible { get; set; }
+        
+        Worksheets Worksheets { get; }
+    }
+    
+    public interface Worksheets {
+        
+        Worksheet Open(string fileName);
+    }
+    
+    public interface Worksheet {
+        
+        void SetValue(string name, object value);
+    }
+    
+    public interface IMatrixValue {
+        
+        void SetElement(int row, int column, object value);
+    }
 }
