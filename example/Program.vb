@@ -1,4 +1,3 @@
-Imports System.Globalization
 Imports Autodesk.Revit
 Imports Autodesk.Revit.Elements
 Imports Revit.SDK.Samples.TestWallThickness.VB.NET

@@ -1,0 +1,39 @@
+Public Class CommandTests
+
+  ' Runs the example with these arguments, typing the worksheet's name into the command's
+  ' file dialog as a user would, and returns what it printed.
+  Private Shared Function Run(ByVal ParamArray args As String()) As String
+    File.WriteAllText("walls.xmcd", "<worksheet/>")
+    Dim dialog As String = "xdotool search --sync --onlyvisible --name '^Open Mathcad files File$'"
+    Dim typist As Process = Process.Start("sh", "-c """ & dialog & " >/dev/null; sleep 1; " & _
+      dialog & " windowfocus --sync type walls.xmcd; sleep 0.5; xdotool key Return""")
+    Dim output As New StringWriter
+    Dim standardOutput As TextWriter = Console.Out
+    Console.SetOut(output)
+    Try
+      Program.Main(args)
+    Finally
+      Console.SetOut(standardOutput)
+      typist.WaitForExit()
+    End Try
+    Return output.ToString().Replace(vbCrLf, vbLf)
+  End Function
+
+  <Fact>
+  Public Sub WallsSendEveryNonZeroLayerAndStackTheirRows()
+    Assert.Equal("thickness = 0.5" & vbLf & "thickness = 0.3" & vbLf & "thickness = 0.2" & vbLf & _
+      "matrix = 0.5, Wall A | 0.3, Wall A | 0.2, Wall B" & vbLf & "Succeeded" & vbLf, _
+      Run("Wall A=0.5,0,0.3", "Wall B=0.2", "Door"))
+  End Sub
+
+  <Fact>
+  Public Sub AWallWithOnlyZeroLayersStillSucceeds()
+    Assert.Equal("matrix = " & vbLf & "Succeeded" & vbLf, Run("Wall C=0,0"))
+  End Sub
+
+  <Fact>
+  Public Sub NoWallIsCancelled()
+    Assert.EndsWith("Cancelled" & vbLf & "Please select one wall at least." & vbLf, Run("Door"))
+  End Sub
+
+End Class
