@@ -1,8 +1,5 @@
 ' A stand-in for Mathcad, a host program not rebuilt here: the automation classes that the
 ' command makes by ProgId, showing on standard output the values that a worksheet receives.
-Imports System.Globalization
-Imports System.IO
-Imports System.Runtime.InteropServices
 
 Namespace MathcadStandIn
 
