@@ -1,3 +1,5 @@
+Imports Formats = Mathcad.__MIDL___MIDL_itf_automation_0262_0001
+
 Public Class CommandTests
 
   ' Runs the example with these arguments, typing the worksheet's name into the command's
@@ -34,6 +36,14 @@ Public Class CommandTests
   <Fact>
   Public Sub NoWallIsCancelled()
     Assert.EndsWith("Cancelled" & vbLf & "Please select one wall at least." & vbLf, Run("Door"))
+  End Sub
+
+  <Fact>
+  Public Sub FormatCodesRunFrom0To21AndTheLaterNamesShareTheirs()
+    Assert.Equal(Enumerable.Range(0, 22), _
+      [Enum].GetValues(GetType(Formats)).Cast(Of Integer)().Distinct().OrderBy(Function(code) code))
+    Assert.Equal({20, 21}, {CInt(Formats.mcXMCD), CInt(Formats.mcXMCDZ)})
+    Assert.Equal({Formats.mcXMCD14, Formats.mcXMCDZ14}, {Formats.mcXMCD, Formats.mcXMCDZ})
   End Sub
 
 End Class
