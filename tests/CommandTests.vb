@@ -5,10 +5,15 @@ Public Class CommandTests
   ' Runs the example with these arguments, typing the worksheet's name into the command's
   ' file dialog as a user would, and returns what it printed.
   Private Shared Function Run(ByVal ParamArray args As String()) As String
+    Return Run("type walls.xmcd; sleep 0.5; xdotool key Return", args)
+  End Function
+
+  ' The same, with these xdotool keys given to the dialog.
+  Private Shared Function Run(ByVal keys As String, ByVal args As String()) As String
     File.WriteAllText("walls.xmcd", "<worksheet/>")
     Dim dialog As String = "xdotool search --sync --onlyvisible --name '^Open Mathcad files File$'"
     Dim typist As Process = Process.Start("sh", "-c """ & dialog & " >/dev/null; sleep 1; " & _
-      dialog & " windowfocus --sync type walls.xmcd; sleep 0.5; xdotool key Return""")
+      dialog & " windowfocus --sync " & keys & """")
     Dim output As New StringWriter
     Dim standardOutput As TextWriter = Console.Out
     Console.SetOut(output)
@@ -36,6 +41,11 @@ Public Class CommandTests
   <Fact>
   Public Sub NoWallIsCancelled()
     Assert.EndsWith("Cancelled" & vbLf & "Please select one wall at least." & vbLf, Run("Door"))
+  End Sub
+
+  <Fact>
+  Public Sub ACancelledDialogIsCancelled()
+    Assert.Equal("Cancelled" & vbLf, Run("key Escape", {"Wall A=0.5"}))
   End Sub
 
   <Fact>

@@ -37,7 +37,10 @@ Public Class Command
   odlg.Filter = "Mathcad files (*.xmcd)|*.xmcd"
   odlg.FilterIndex = 1
   odlg.RestoreDirectory = True
-  odlg.ShowDialog()
+  If odlg.ShowDialog() <> DialogResult.OK Then
+    odlg.Dispose()
+    Return IExternalCommand.Result.Cancelled
+  End If
 
   Dim MathcadApp As Mathcad.Application = Nothing
   Dim MathcadWorksheet As Mathcad.Worksheet
@@ -54,6 +57,7 @@ Public Class Command
   MathcadApp.Visible = True
   'Open the specified file
   MathcadWorksheet = MathcadApp.Worksheets.Open(odlg.FileName)
+  odlg.Dispose()
 
   count = 0
   m2 = CType(CreateObject("Mathcad.MatrixValue"), Mathcad.IMatrixValue)
