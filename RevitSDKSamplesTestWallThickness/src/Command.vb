@@ -25,7 +25,7 @@ Public Class Command
   Dim element As Element
 
   Dim count As Integer
-  Dim m2 As Mathcad.IMatrixValue
+  Dim matrix As Mathcad.IMatrixValue
 
   Dim isInWall As Boolean = False
   Dim odlg As OpenFileDialog
@@ -60,7 +60,7 @@ Public Class Command
   odlg.Dispose()
 
   count = 0
-  m2 = CType(CreateObject("Mathcad.MatrixValue"), Mathcad.IMatrixValue)
+  matrix = CType(CreateObject("Mathcad.MatrixValue"), Mathcad.IMatrixValue)
   'Get the thickness and name of the wall
   For Each element In document.Selection.Elements
     If TypeOf element Is Wall Then
@@ -75,10 +75,10 @@ Public Class Command
             MathcadWorksheet.SetValue("thickness", wall.WallType.CompoundStructure. _
                                       Layers(i).Thickness)
 
-            'tbl(count, 0) value pair
-            m2.SetElement(count, 0, wall.WallType.CompoundStructure.Layers(i). _
+            'matrix(count, 0) value pair
+            matrix.SetElement(count, 0, wall.WallType.CompoundStructure.Layers(i). _
                                           Thickness)
-            m2.SetElement(count, 1, wall.Name)
+            matrix.SetElement(count, 1, wall.Name)
             ' The row counter is shared by all walls, so their rows stack. If wall A adds rows 0
             ' and 1, wall B starts at row 2.
             count += 1
@@ -89,7 +89,7 @@ Public Class Command
     End If
   Next
   ' The matrix is sent once, after every wall has added its rows.
-  MathcadWorksheet.SetValue("matrix", m2)
+  MathcadWorksheet.SetValue("matrix", matrix)
   ' The command fails only when the selection holds no wall at all. A selected wall whose layers
   ' are all zero-thick still counts as success.
   If (isInWall) Then
